@@ -43,11 +43,12 @@ Public Class Shark
     End Function
 
     Public Overrides Sub Move(ByVal newOcean As Ocean)
-        ' Tries north, east, south, then west, and stops at the first fish.
+        ' Tries north, east, south, then west, and stops at the first fish. With none, it stays.
         Dim hunted As Boolean = Hunt(newOcean, newOcean.northOf(myLocation))
         If Not hunted Then hunted = Hunt(newOcean, newOcean.eastOf(myLocation))
         If Not hunted Then hunted = Hunt(newOcean, newOcean.southOf(myLocation))
         If Not hunted Then hunted = Hunt(newOcean, newOcean.westOf(myLocation))
+        If Not hunted Then MyBase.Move(newOcean)
         ' Counts down every tick, even below zero. Breeding then waits for the next catch.
         myTicksUntilBreed = myTicksUntilBreed - 1
     End Sub

@@ -47,7 +47,6 @@ Public Class WatorForm
                     .DrawImage(img, New PointF(finalX, finalY))
                 Next
             Next
-            .Dispose()
         End With
     End Sub
 

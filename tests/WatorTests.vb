@@ -45,6 +45,8 @@ Public Class WatorFormTests
     Sub StartShowsAStoppedOceanOfSuperSharksAndOneBoat()
         Assert.False(form.Timer.Enabled)
         Assert.Equal("Go", form.StopGoButton.Text)
+        ' Each Paint handler draws on the same Graphics, so the form's must leave it open.
+        AddHandler form.GraphicsPanel.Paint, Sub(sender, e) e.Graphics.Save()
         ' Water is blue, a super shark red and the boat yellow.
         Dim cells = PaintedCells()
         Dim boats = cells.Count(Function(c) c.R > 128 AndAlso c.G > 128 AndAlso c.B < 128)
@@ -104,8 +106,8 @@ Public Class OceanTests
         Dim after = Tick(ocean)
         Assert.Same(boat, after.getObject(New Point(1, 1)))
         Assert.IsType(Of Fish)(after.getObject(New Point(3, 1)))
-        ' A shark with no fish beside it writes nothing, so it is gone.
-        Assert.IsType(Of Water)(after.getObject(New Point(1, 3)))
+        ' A shark with no fish beside it stays where it is.
+        Assert.IsType(Of Shark)(after.getObject(New Point(1, 3)))
     End Sub
 
     <Fact>
@@ -145,13 +147,12 @@ Public Class OceanTests
 
     <Fact>
     Sub SharkTakesTheFirstFishOfNorthEastSouthWest()
-        ' No fish can step north of the first shark, nor beside the third.
+        ' No fish can step north of the first shark.
         Dim ocean As New Ocean(12, 12)
         Dim first As New Shark(New Point(3, 3))
         Dim second As New Shark(New Point(9, 9))
         ocean.putObject(first)
         ocean.putObject(second)
-        ocean.putObject(New Shark(New Point(3, 9)))
         For Each p In {New Point(4, 3), New Point(3, 4), New Point(2, 3), New Point(9, 8), New Point(10, 9)}
             ocean.putObject(New Fish(p))
         Next
