@@ -140,9 +140,10 @@ Public Class OceanTests
 
         ' The shark is scanned first, yet finds the fish east of it, since fish are written first.
         ocean = New Ocean(5, 5)
-        ocean.putObject(New Shark(New Point(1, 1)))
+        Dim shark As New Shark(New Point(1, 1))
+        ocean.putObject(shark)
         ocean.putObject(New Fish(New Point(2, 1)))
-        Assert.Equal(1, Count(Tick(ocean), GetType(Shark)))
+        Assert.Same(shark, Tick(ocean).getObject(New Point(2, 1)))
     End Sub
 
     <Fact>
