@@ -42,8 +42,8 @@ Public Class WatorForm
                 For y = 1 To OCEAN_HEIGHT
                     img = myOcean.getObject(New Point(x, y)).Image
                     ' Cell (1, 1) is drawn at pixel (0, 0) and cell (40, 30) at (390, 290).
-                    finalX = 10 * (x - 1)
-                    finalY = 10 * (y - 1)
+                    finalX = OCEAN_CELL_WIDTH * (x - 1)
+                    finalY = OCEAN_CELL_HEIGHT * (y - 1)
                     .DrawImage(img, New PointF(finalX, finalY))
                 Next
             Next
