@@ -24,7 +24,7 @@ Public Class Shark
     ''' takes that cell and, if it is due, leaves a new plain Shark behind.
     ''' </summary>
     Protected Function Hunt(ByVal newOcean As Ocean,
-                       ByVal p As Point)
+                       ByVal p As Point) As Boolean
 
         Dim hunted As Boolean = False
 
